@@ -131,7 +131,7 @@ Module My_Function
                 Dim fileName As String
                 Dim i As Integer
                 For i = 0 To files.Length() - 1
-                    fileName = files(i).Substring(files(i).LastIndexOf("\") + 1, files(i).Length - files(i).LastIndexOf("\") - 1)
+                    fileName = IO.Path.GetFileName(files(i))
                     System.IO.File.Copy(files(i), toPath + "\" + folderName + "\" + fileName, True)
                 Next '递归调用本函数，将目录下的子目录和文件全部复制过去
                 di = New System.IO.DirectoryInfo(fromFile)
@@ -139,7 +139,7 @@ Module My_Function
                 Dim j As Integer
                 Dim tempFile As String '因为GetFiles函数是读取文件的全部路径，所以在递归读取的时候全路径需要再加上目录名
                 For j = 0 To fileOrFolders.Length() - 1
-                    tempFile = fromFile + "\" + fileOrFolders(j).ToString()
+                    tempFile = fromFile + "\" + fileOrFolders(j).Name
                     CopyFile(True, tempFile, toPath + "\" + folderName)
                 Next
             End If
@@ -156,7 +156,7 @@ Module My_Function
         End If
         Try
             Dim myStream As System.IO.FileStream = System.IO.File.Open(FileName, IO.FileMode.Open)
-            Dim fileData As Byte() = New Byte(myStream.Length) {}
+            Dim fileData As Byte() = New Byte(myStream.Length - 1) {}
             myStream.Read(fileData, 0, myStream.Length)
             Dim convertBytes As System.Text.Encoding = System.Text.Encoding.Default
             myStream.Close()
@@ -232,7 +232,7 @@ Module My_Function
                 If Asc(Chr(I_SourceAsc Xor RndNumber)) = I_SourceAsc Xor RndNumber Then I_SourceAsc = I_SourceAsc Xor RndNumber
                 Result = Result & Chr(I_SourceAsc)
             Next
-            Encrypt = Result
+            Encrypt = Result & Right(Source, MA)
         Catch excep As Exception
             MsgBox("系统错误：0019")
             Return ("")

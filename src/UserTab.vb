@@ -4,7 +4,7 @@ Option Explicit On
 ''' Tab strip item drawn entirely into its own Image: a 25-pixel-high frame from left cap, stretched
 ''' centre and right cap, plus icon, title and a 9x9 close button.
 ''' </summary>
-Public Class TabPage
+Public Class UserTab
     Inherits PictureBox
     Public Event UserClick(ByVal sender As Object, ByVal e As EventArgs) '标签被点击触发（包括选中、取消选中）
     Public Event UserUnload(ByVal sender As Object, ByVal e As EventArgs) '卸载当前标签

@@ -5,7 +5,7 @@ Imports System.Data.SQLite
 
 '测试辅助：数据文件、像用户一样触发事件、回答密码框
 Module Helpers
-    Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+    Friend Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
     Function DataFile(ByVal folder As String, ByVal name As String) As String
         Return IO.Path.Combine(Application.StartupPath, "data", folder, name)

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 '各功能所依赖的规则与出错路径
 Public Class RuleTests
 
@@ -51,9 +49,9 @@ Public Class RuleTests
             For i As Integer = 1 To 2
                 UpDate = Now.AddSeconds(-10)
                 Array.Clear(lisi_data, 0, lisi_data.Length)
-                GetType(UserBrowers).GetField("OldUrl", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(b, "http://a.example/")
-                GetType(UserBrowers).GetField("OldTitle", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(b, "A")
-                GetType(UserBrowers).GetMethod("db_add_url", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b, Nothing)
+                GetType(UserBrowers).GetField("OldUrl", Hidden).SetValue(b, "http://a.example/")
+                GetType(UserBrowers).GetField("OldTitle", Hidden).SetValue(b, "A")
+                GetType(UserBrowers).GetMethod("db_add_url", Hidden).Invoke(b, Nothing)
             Next
         End Using
         db.Query("SELECT [url],[count] FROM [Site_List]")

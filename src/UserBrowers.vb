@@ -598,6 +598,7 @@ Public Class UserBrowers
     End Sub
 
     Private Sub My_PictureBox1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox6.MouseEnter, PictureBox7.MouseEnter, PictureBox4.MouseEnter, PictureBox3.MouseEnter, PictureBox11.MouseEnter, PictureBox2.MouseEnter, PictureBox5.MouseEnter
+        If sender.Width = 27 Then Exit Sub
         sender.Width = 27
         sender.Height = 27
         sender.Left = sender.Left - 1
@@ -607,6 +608,7 @@ Public Class UserBrowers
     End Sub
 
     Private Sub My_PictureBox1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox6.MouseLeave, PictureBox7.MouseLeave, PictureBox4.MouseLeave, PictureBox3.MouseLeave, PictureBox11.MouseLeave, PictureBox2.MouseLeave, PictureBox5.MouseLeave
+        If sender.ClientRectangle.Contains(sender.PointToClient(MousePosition)) Then Exit Sub
         sender.Width = 25
         sender.Height = 25
         sender.Left = sender.Left + 1

@@ -67,6 +67,20 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Sub ToolbarButtonHoverMovesItOnce()
+        Using b As New MyBrow("")
+            Dim p As PictureBox = b.PictureBox5
+            Dim left As Integer = p.Left
+            Fire(p, "OnMouseEnter", EventArgs.Empty)
+            Fire(p, "OnMouseEnter", EventArgs.Empty)
+            Assert.Equal(left - 1, p.Left)
+            Fire(p, "OnMouseLeave", EventArgs.Empty)
+            Assert.Equal(left, p.Left)
+            Assert.Equal(25, p.Width)
+        End Using
+    End Sub
+
+    <Fact>
     Sub TabsOpenTitleSelectAndClose()
         Using f As Main = ShowMain()
             Assert.Single(Tab_Button)

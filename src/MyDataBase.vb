@@ -3,8 +3,8 @@ Imports System.Data.SQLite
 '总数据库：data\db\data.db（SQLite），表结构见 data\db\schema.sql，首次启动时建立
 Public Class MyDataBase
     Private conn As SQLiteConnection
-    Private rows As New DataTable
-    Private row As Integer = -1
+    <ThreadStatic> Private Shared rows As DataTable '每个线程各自的查询结果，记录线程与界面线程互不干扰
+    <ThreadStatic> Private Shared row As Integer
 
     Public Sub New()
         Dim path As String = IO.Path.Combine(Application.StartupPath, "data", "db")
@@ -17,9 +17,11 @@ Public Class MyDataBase
     Public Sub Query(ByVal sql As String)
         rows = New DataTable
         row = -1
-        Using da As New SQLiteDataAdapter(sql, conn)
-            da.Fill(rows)
-        End Using
+        SyncLock conn
+            Using da As New SQLiteDataAdapter(sql, conn)
+                da.Fill(rows)
+            End Using
+        End SyncLock
     End Sub
 
     '移到下一行，没有时返回 False
@@ -35,8 +37,10 @@ Public Class MyDataBase
 
     '执行不返回结果的语句
     Public Sub Exec(ByVal sql As String)
-        Using cmd As New SQLiteCommand(sql, conn)
-            cmd.ExecuteNonQuery()
-        End Using
+        SyncLock conn
+            Using cmd As New SQLiteCommand(sql, conn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End SyncLock
     End Sub
 End Class

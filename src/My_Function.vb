@@ -100,7 +100,7 @@ Module My_Function
                 Case 48 To 57, 65 To 90, 97 To 122
                     rst += ch
                 Case Else
-                    enc = Hex(Asc(ch))
+                    enc = Hex(Asc(ch)).PadLeft(2, "0"c)
                     If (enc.Length > 4) Then enc = enc.Substring(4)
                     rst = rst + "%" + enc.Substring(0, 2)
                     If (enc.Length > 2) Then
@@ -251,6 +251,7 @@ Module My_Function
             MyWebRequest.KeepAlive = False
             Dim MyStreamReader As New IO.StreamReader(MyHttpWebResponse.GetResponseStream, Encoding.GetEncoding(0))
             Dim PageHtml As String = MyStreamReader.ReadToEnd
+            MyHttpWebResponse.Close()
             Return (PageHtml)
         Catch ex As Exception
             Return ("")

@@ -32,7 +32,7 @@ Public Class UserBrowers
         UrlSelect = True
     End Sub
 
-    Dim db_add_url_logo As Boolean = False
+    Shared db_add_url_logo As Integer = 0 '各分身的记录线程共用 db 与 lisi_data，一次只进一个
     Dim show_null As Boolean = False
     Dim max_select As Short = 0
 
@@ -386,7 +386,7 @@ Public Class UserBrowers
             If Main.FormBorderStyle <> FormBorderStyle.None Then
                 If MsgBox("你确定要删除这个收藏内容吗？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     db.Query("DELETE FROM [MySite_List] WHERE [id]=" & CLng(Val(te(1))))
-                    IO.File.Delete(Application.StartupPath & "\data\pics\" & te(2) & ".jpg")
+                    IO.File.Delete(Application.StartupPath & "\data\pics\" & IO.Path.GetFileName(te(2)) & ".jpg")
                     IO.File.Delete(Application.StartupPath & "\data\cache\cache.dat")
                 End If
                 Null_Url()
@@ -445,13 +445,14 @@ Public Class UserBrowers
     Private Sub WebBrowser1_NewWindowWithTaget(ByVal sender As Object, ByVal e As WebBrowserExtendedNavigatingEventArgs) Handles WebBrowser1.NewWindowWithTaget
         e.Cancel = True
         If Mid(e.Url, 1, 7) = "this://" Then
-            this_event(e.Url)
+            If WebBrowser1.Url.ToString = "about:blank" Then this_event(e.Url) '只接受程序自己生成的页面
             Exit Sub
         Else
 
 
             Dim t_url As String = e.Url.ToString
             Dim t1() As String = t_url.Split("/")
+            If t1.Length < 3 Then Exit Sub
             Dim t2() As String = (t1(2)).Split(".")
             Dim t3() As String = (WebBrowser1.Url.Host).Split(".")
             Dim t2_l, t3_l As Short
@@ -461,7 +462,7 @@ Public Class UserBrowers
             If t3_l >= 2 AndAlso Array.IndexOf(Ok_Site, t3(t3_l - 2)) > -1 Then
                 RaiseEvent New_Page(Me, e, e.Url)
             ElseIf t3_l > 2 AndAlso (t3(t3_l - 2) = "com" OrElse t3(t3_l - 2) = "net" OrElse t3(t3_l - 2) = "gov" OrElse t3(t3_l - 2) = "org") Then
-                If t3(t3_l - 3) = t2(t2_l - 3) AndAlso t3(t3_l - 2) = t2(t2_l - 2) AndAlso t3(t3_l - 1) = t2(t2_l - 1) Then
+                If t2_l > 2 AndAlso t3(t3_l - 3) = t2(t2_l - 3) AndAlso t3(t3_l - 2) = t2(t2_l - 2) AndAlso t3(t3_l - 1) = t2(t2_l - 1) Then
                 Else
                     If MessageBox.Show("这可能是广告！" & vbCrLf & vbCrLf & "地址：" & "http://" & t1(2) & vbCrLf & vbCrLf & "你确定要打开这个网站吗？", "安全警告！", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
                         Exit Sub
@@ -469,7 +470,7 @@ Public Class UserBrowers
                 End If
                 RaiseEvent New_Page(Me, e, e.Url)
             ElseIf t3_l > 1 Then
-                If t3(t3_l - 2) <> t2(t2_l - 2) OrElse t3(t3_l - 1) <> t2(t2_l - 1) Then
+                If t2_l < 2 OrElse t3(t3_l - 2) <> t2(t2_l - 2) OrElse t3(t3_l - 1) <> t2(t2_l - 1) Then
                     If MessageBox.Show("这可能是广告！" & vbCrLf & vbCrLf & "地址：" & "http://" & t1(2) & vbCrLf & vbCrLf & "你确定要打开这个网站吗？", "安全警告！", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
                         Exit Sub
                     End If
@@ -489,6 +490,7 @@ Public Class UserBrowers
 
         Dim t_url As String = CType(sender, WebBrowser).Document.ActiveElement.GetAttribute("href")
         Dim t1() As String = t_url.Split("/")
+        If t1.Length < 3 Then Exit Sub
         Dim t2() As String = (t1(2)).Split(".")
         Dim t3() As String = (WebBrowser1.Url.Host).Split(".")
 
@@ -500,7 +502,7 @@ Public Class UserBrowers
             RaiseEvent New_Page(Me, e, CType(sender, WebBrowser).Document.ActiveElement.GetAttribute("href"))
         ElseIf t3_l > 2 AndAlso (t3(t3_l - 2) = "com" OrElse t3(t3_l - 2) = "net" OrElse t3(t3_l - 2) = "gov" OrElse t3(t3_l - 2) = "org") Then
 
-            If t3(t3_l - 3) = t2(t2_l - 3) AndAlso t3(t3_l - 2) = t2(t2_l - 2) AndAlso t3(t3_l - 1) = t2(t2_l - 1) Then
+            If t2_l > 2 AndAlso t3(t3_l - 3) = t2(t2_l - 3) AndAlso t3(t3_l - 2) = t2(t2_l - 2) AndAlso t3(t3_l - 1) = t2(t2_l - 1) Then
 
             Else
                 If MessageBox.Show("这可能是广告！" & vbCrLf & vbCrLf & "地址：" & "http://" & t1(2) & vbCrLf & vbCrLf & "你确定要打开这个网址吗？", "安全警告！", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
@@ -509,7 +511,7 @@ Public Class UserBrowers
             End If
             RaiseEvent New_Page(Me, e, CType(sender, WebBrowser).Document.ActiveElement.GetAttribute("href"))
         ElseIf t3_l > 1 Then
-            If t3(t3_l - 2) <> t2(t2_l - 2) OrElse t3(t3_l - 1) <> t2(t2_l - 1) Then
+            If t2_l < 2 OrElse t3(t3_l - 2) <> t2(t2_l - 2) OrElse t3(t3_l - 1) <> t2(t2_l - 1) Then
                 If MessageBox.Show("这可能是广告！" & vbCrLf & vbCrLf & "地址：" & "http://" & t1(2) & vbCrLf & vbCrLf & "你确定要打开这个网址吗？", "安全警告！", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 End If
@@ -938,9 +940,11 @@ Public Class UserBrowers
         Try
             Dim tool As New SnapLibrary.Snapshot
             Dim bitmap As Bitmap
-            bitmap = tool.TakeSnapshot(WebBrowser1.ActiveXInstance, New Rectangle(0, 0, width, height))
-            bitmap = ImageHelper.CatPic(bitmap, 196, 136)
+            Using snap As Bitmap = tool.TakeSnapshot(WebBrowser1.ActiveXInstance, New Rectangle(0, 0, width, height))
+                bitmap = ImageHelper.CatPic(snap, 196, 136)
+            End Using
             bitmap.Save(path, format)
+            bitmap.Dispose()
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -954,10 +958,9 @@ Public Class UserBrowers
     '分网站记录自己的历史，显示URL列表
     Private Sub db_add_url()
 
-        Do While db_add_url_logo = True
+        Do While Interlocked.Exchange(db_add_url_logo, 1) = 1
             Thread.Sleep(50)
         Loop
-        db_add_url_logo = True
         Try
             Dim site1, site2 As String
             site1 = OldUrl
@@ -965,12 +968,12 @@ Public Class UserBrowers
 
 
             If Mid(site2.ToLower, 1, 7) = "http://" Then
-                db_add_url_logo = False
+                db_add_url_logo = 0
                 Exit Sub
             End If
 
             If DateDiff(DateInterval.Second, My_Function.UpDate, Now()) < 3 Then
-                db_add_url_logo = False
+                db_add_url_logo = 0
                 Exit Sub
             End If
 
@@ -980,7 +983,7 @@ Public Class UserBrowers
                 My_Function.lisi_logo += 1
             Else
                 If Array.IndexOf(My_Function.lisi_data, site1) >= 0 Then
-                    db_add_url_logo = False
+                    db_add_url_logo = 0
                     Exit Sub
 
 
@@ -1001,9 +1004,9 @@ Public Class UserBrowers
             Else
                 db.Exec("INSERT INTO [Site_List] ([url], [name],[time],[count]) VALUES ('" & Replace(site1, "'", "") & "','" & Replace(site2, "'", "") & "','" & Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & "',1)")
             End If
-            db_add_url_logo = False
+            db_add_url_logo = 0
         Catch ex As Exception
-            db_add_url_logo = False
+            db_add_url_logo = 0
         End Try
 
     End Sub

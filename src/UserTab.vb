@@ -62,9 +62,10 @@ Public Class UserTab
                 ' The value is used both as the host name and as the cache file name under
                 ' data\icons.
                 If IO.File.Exists(Application.StartupPath & "\data\icons\" & ico & ".jpg") Then
-                    Using g As Graphics = Graphics.FromImage(Image)
-                        g.DrawImage(Image.FromFile(Application.StartupPath & "\data\icons\" & ico & ".jpg"), New Rectangle(10, 5, 16, 16), New Rectangle(0, 0, 16, 16), GraphicsUnit.Pixel)
+                    Using g As Graphics = Graphics.FromImage(Image), cached As Image = Image.FromFile(Application.StartupPath & "\data\icons\" & ico & ".jpg")
+                        g.DrawImage(cached, New Rectangle(10, 5, 16, 16), New Rectangle(0, 0, 16, 16), GraphicsUnit.Pixel)
                     End Using
+                    IcoUrl = ico
                     Return
                 End If
                 ' GetResponse blocks the calling thread until the site answers. Any failure in
@@ -76,6 +77,8 @@ Public Class UserTab
                 Using g As Graphics = Graphics.FromImage(Image)
                     g.DrawImage(bit, New Rectangle(10, 5, 16, 16), New Rectangle(0, 0, 16, 16), GraphicsUnit.Pixel)
                 End Using
+                bit.Dispose()
+                response.Close()
             Catch ex As Exception
                 Using g As Graphics = Graphics.FromImage(Image)
                     g.DrawImage(My.Resources.tag_page_logo, New Rectangle(10, 5, 16, 16), New Rectangle(0, 0, 16, 16), GraphicsUnit.Pixel)
@@ -88,7 +91,9 @@ Public Class UserTab
         ' oldse is not updated here, so the next reprint sees a changed state and redraws with the
         ' title.
         Selected = False
+        Dim oldImage As Image = Image
         Image = New Bitmap(Width, Height)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         Using g As Graphics = Graphics.FromImage(Image)
             g.InterpolationMode = Drawing2D.InterpolationMode.High
             g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
@@ -104,7 +109,9 @@ Public Class UserTab
     End Sub
     Public Sub Set_Focus() '选中
         Selected = True
+        Dim oldImage As Image = Image
         Image = New Bitmap(Width, Height)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         Using g As Graphics = Graphics.FromImage(Image)
             g.InterpolationMode = Drawing2D.InterpolationMode.High
             g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
@@ -127,7 +134,6 @@ Public Class UserTab
             Using g As Graphics = Graphics.FromImage(Image)
                 g.InterpolationMode = Drawing2D.InterpolationMode.Low
                 g.SmoothingMode = Drawing2D.SmoothingMode.Default
-                g.Clear(Color.Transparent)
                 g.DrawImage(My.Resources.tab_close_active, New Rectangle(Width - 21, 8, 9, 9), New Rectangle(0, 0, 9, 9), GraphicsUnit.Pixel)
             End Using
         End If
@@ -153,7 +159,9 @@ Public Class UserTab
             w = Width
             oldse = Selected
             oldTitle = UserTitle
+            Dim oldImage As Image = Image
             Image = New Bitmap(Width, Height)
+            If oldImage IsNot Nothing Then oldImage.Dispose()
             If Selected Then
                 Using g As Graphics = Graphics.FromImage(Image)
                     g.InterpolationMode = Drawing2D.InterpolationMode.Low
@@ -168,6 +176,8 @@ Public Class UserTab
                     ' The title box starts at x=23 and is Width-50 wide. For example, Width 150
                     ' gives 100 pixels.
                     g.DrawString(UserTitle, f, blackBrush, New RectangleF(23, 8, Width - 50, 20))
+                    f.Dispose()
+                    blackBrush.Dispose()
                 End Using
             Else
                 Using g As Graphics = Graphics.FromImage(Image)
@@ -181,8 +191,14 @@ Public Class UserTab
                     Dim blackBrush As SolidBrush = New SolidBrush(Color.Black)
                     Dim f As Font = New Font("宋体", 9)
                     g.DrawString(UserTitle, f, blackBrush, New RectangleF(23, 8, Width - 50, 20))
+                    f.Dispose()
+                    blackBrush.Dispose()
                 End Using
             End If
+            ' The new image has no icon yet: draw the current one again.
+            Dim ico As String = IcoUrl
+            IcoUrl = Nothing
+            TabIco(ico)
         End If
     End Sub
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)

@@ -89,11 +89,18 @@ Public Class JobTests
             Assert.Equal(1, Tab_This)
             Assert.Same(UserBrowersArray(1), f.Controls(0))
             Assert.Equal(Tab_Button(1).Tag, UserBrowersArray(1).Tag)
+            '没有主机名的新窗口地址（邮件链接）不开分身，也不出错
+            Dim mail As New WebBrowserExtendedNavigatingEventArgs("mailto:kid@example.org")
+            GetType(MyBrower).GetMethod("OnNewWindow3", Hidden).Invoke(UserBrowersArray(1).WebBrowser1, {mail.Url, mail})
+            Assert.Equal(2, Tab_Button.Length)
 
             RaiseEv(UserBrowersArray(1), "TitleChanged", CStr(UserBrowersArray(1).Tag), "Page two", "0")
             RaiseEv(UserBrowersArray(1), "TitleChanged", CStr(UserBrowersArray(1).Tag), "ThisOld", "1")
             Assert.Equal("Page two", Tab_Button(1).UserText)
             Assert.Equal("", Tab_Button(0).UserText)
+            '标题再变时图标还在
+            RaiseEv(UserBrowersArray(1), "TitleChanged", CStr(UserBrowersArray(1).Tag), "Page 2", "1")
+            Assert.Equal(Color.FromArgb(200, 208, 216).ToArgb, CType(Tab_Button(1).Image, Bitmap).GetPixel(15, 12).ToArgb)
 
             Fire(Tab_Button(0), "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 50, 12, 0))
             Assert.Equal(0, Tab_This)
@@ -161,7 +168,10 @@ Public Class JobTests
 
     <Fact>
     Sub TabReleaseOverCloseBoxUnloadsElseClicks()
-        Using t As New MyTab With {.Width = 150, .Height = 25}
+        Using t As New MyTab With {.Width = 150, .Height = 25, .UserText = "x"}
+            '指到关闭按钮时标签其余部分不被擦掉
+            Fire(t, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 133, 12, 0))
+            Assert.Equal(Color.White.ToArgb, CType(t.Image, Bitmap).GetPixel(5, 12).ToArgb)
             Dim got As String = ""
             AddHandler t.UserClick, Sub() got &= "click "
             AddHandler t.UserUnload, Sub() got &= "unload "

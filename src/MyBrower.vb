@@ -1,5 +1,4 @@
 Imports System.Windows.Forms
-Imports System.Data.SQLite 
 
 Public Class MyBrower
     Inherits WebBrowser

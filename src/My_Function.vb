@@ -2,7 +2,6 @@ Imports System.Text
 Imports System.Windows.Forms
 Imports System.Math
 Imports System.Data
-Imports System.Data.SQLite
 
 
 Module My_Function

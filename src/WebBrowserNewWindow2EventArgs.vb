@@ -1,6 +1,5 @@
 Imports System.Windows.Forms
 Imports System.ComponentModel
-Imports System.Data.SQLite 
 
 Public Class WebBrowserNewWindow2EventArgs
     Inherits CancelEventArgs

@@ -1,5 +1,3 @@
-Imports System.Data.SQLite 
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class exit_Dialog
     Inherits System.Windows.Forms.Form

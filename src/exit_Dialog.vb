@@ -1,5 +1,3 @@
-Imports System.Data.SQLite 
-
 Public Class exit_Dialog
 
 

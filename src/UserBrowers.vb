@@ -39,7 +39,7 @@ Public Class UserBrowers
     '更新当前窗口
     Private Sub WebBrowser1_NavigateComplete2(ByVal pDisp As Object, ByRef URL As Object)
         If URL.ToString = WebBrowser1.Document.Url.ToString Then
-            RaiseEvent TitleChanged(Me.Tag, "ThisOld", WebBrowser1.Url.Host.ToString)
+            RaiseEvent TitleChanged(Me.Tag, "ThisOld", WebBrowser1.Url.Host)
         End If
     End Sub
 
@@ -52,7 +52,7 @@ Public Class UserBrowers
     End Sub
 
     Private Sub WebBrowser1_NewWindow3(ByRef ppDisp As Object, ByRef Cancel As Boolean, ByVal dwFlags As UInt32, ByVal bstrUrlContext As String, ByVal bstrUrl As String)
-        MsgBox("屏蔽弹出窗口:" & bstrUrl.ToString)
+        MsgBox("屏蔽弹出窗口:" & bstrUrl)
         Cancel = True
     End Sub
 
@@ -64,7 +64,7 @@ Public Class UserBrowers
 
             Dim sourString As String
             Dim regString As String
-            regString = "http://" & WebBrowser1.Url.Host.ToString
+            regString = "http://" & WebBrowser1.Url.Host
             sourString = URL.ToString
             If (regString.Length <= sourString.Length) Then
                 If (Mid(sourString, 1, regString.Length) <> regString) Then
@@ -423,7 +423,7 @@ Public Class UserBrowers
     '页面内标题变化事件，修改相应标签
     Private Sub WebBrowser1_DocumentTitleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WebBrowser1.DocumentTitleChanged
 
-        Dim now As String = WebBrowser1.Url.OriginalString.ToString
+        Dim now As String = WebBrowser1.Url.OriginalString
 
         If OldUrl <> now Or OldTitle <> WebBrowser1.DocumentTitle Then
             OldUrl = now
@@ -433,7 +433,7 @@ Public Class UserBrowers
             End If
             SiteUrl.Text = OldUrl
             Dim db_each As Thread
-            RaiseEvent TitleChanged(Me.Tag, WebBrowser1.DocumentTitle, 1)
+            RaiseEvent TitleChanged(Me.Tag, WebBrowser1.DocumentTitle, "1")
             If OldUrl.Trim <> "" And OldTitle.Trim <> "" And OldUrl.Trim <> "about:blank" And OldTitle.Trim <> "域名纠错系统" And OldTitle.Trim <> "404 Not Found" Then
                 db_each = New Thread(AddressOf db_add_url)
                 db_each.Start()
@@ -450,7 +450,7 @@ Public Class UserBrowers
         Else
 
 
-            Dim t_url As String = e.Url.ToString
+            Dim t_url As String = e.Url
             Dim t1() As String = t_url.Split("/")
             If t1.Length < 3 Then Exit Sub
             Dim t2() As String = (t1(2)).Split(".")
@@ -523,12 +523,12 @@ Public Class UserBrowers
 
     '打开网页完成，修改当前窗口
     Private Sub WebBrowser1_Navigated(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs) Handles WebBrowser1.Navigated
-        Dim now As String = WebBrowser1.Url.OriginalString.ToString
+        Dim now As String = WebBrowser1.Url.OriginalString
 
         If OldUrl <> now Then
             SiteUrl.Text = now
             OldUrl = now
-            RaiseEvent TitleChanged(Me.Tag, "ThisOld", 1)
+            RaiseEvent TitleChanged(Me.Tag, "ThisOld", "1")
         End If
     End Sub
 
@@ -591,12 +591,12 @@ Public Class UserBrowers
     '鼠标事件：
 
     Private Sub MyPictureBox_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox6.MouseDown, PictureBox7.MouseDown, PictureBox4.MouseDown, PictureBox3.MouseDown, PictureBox11.MouseDown, PictureBox2.MouseDown, PictureBox5.MouseDown
-        CType(sender, Object).BackColor = Color.LightSlateGray
+        sender.BackColor = Color.LightSlateGray
 
     End Sub
 
     Private Sub My_PictureBox_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox6.MouseUp, PictureBox7.MouseUp, PictureBox4.MouseUp, PictureBox3.MouseUp, PictureBox11.MouseUp, PictureBox2.MouseUp, PictureBox5.MouseUp
-        CType(sender, Object).BackColor = Color.LightSteelBlue
+        sender.BackColor = Color.LightSteelBlue
     End Sub
 
     Private Sub My_PictureBox1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox6.MouseEnter, PictureBox7.MouseEnter, PictureBox4.MouseEnter, PictureBox3.MouseEnter, PictureBox11.MouseEnter, PictureBox2.MouseEnter, PictureBox5.MouseEnter
@@ -675,7 +675,7 @@ Public Class UserBrowers
             Exit Sub
         End If
 
-        Dim t_url As String = WebBrowser1.Url.OriginalString.ToString
+        Dim t_url As String = WebBrowser1.Url.OriginalString
         If t_url.StartsWith("http://") And WebBrowser1.DocumentTitle <> "" Then
             Dim time1 As String = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss")
 
@@ -710,7 +710,7 @@ Public Class UserBrowers
         End If
 
 
-        Dim t_url As String = WebBrowser1.Url.OriginalString.ToString
+        Dim t_url As String = WebBrowser1.Url.OriginalString
         If t_url.StartsWith("http://") Then
             SaveToFile(t_url, Application.StartupPath & "\data\db\home.db", "把" & t_url & "设为首页完成！")
         Else
@@ -1086,7 +1086,7 @@ Public Class UserBrowers
         Dim doc2 As IHTMLDocument2 = CType(WebBrowser1.Document.DomDocument, IHTMLDocument2)
 
         Dim sel As IHTMLTxtRange
-        If doc2.selection.type.ToString.ToLower <> "none" Then
+        If doc2.selection.type.ToLower <> "none" Then
 
             sel = CType(doc2.selection.createRange(), IHTMLTxtRange)
 
@@ -1107,7 +1107,7 @@ Public Class UserBrowers
                 End Try
 
 
-                If doc2.selection.type.ToString.ToLower <> "none" Then
+                If doc2.selection.type.ToLower <> "none" Then
 
                     sel = CType(doc2.selection.createRange(), IHTMLTxtRange)
 

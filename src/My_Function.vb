@@ -58,7 +58,6 @@ Module My_Function
 
     '保存配置文件
     Public Sub Save_ini()
-        Dim ini_data As String = Join(this_ini, vbCr)
         Dim ini_data_W As String = Encrypt(Join(this_ini, vbCr), 2, 2)
         Call SaveToFile(ini_data_W, INI_FName, "")
     End Sub

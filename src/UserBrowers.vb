@@ -104,7 +104,6 @@ Public Class UserBrowers
             i = 1
             Dim te() As String
             Dim titles As String
-            Dim t_time As String
 
             Do While db.NextRow
                 If i Mod 3 = 1 Then
@@ -114,7 +113,6 @@ Public Class UserBrowers
                 te = db.GetData("url").Split("/")
                 titles = db.GetData("name").Trim
                 titles = getStr(titles, 24)
-                t_time = db.GetData("time")
 
 
                 If IO.File.Exists(Application.StartupPath & "\data\icons\" & te(2) & ".jpg") Then
@@ -265,7 +263,6 @@ Public Class UserBrowers
             i = 1
             Dim te() As String
             Dim titles As String
-            Dim t_time As String
             Do While db.NextRow
                 If i Mod 3 = 1 Then
                     Textstr &= "<div class='list'>"
@@ -273,7 +270,6 @@ Public Class UserBrowers
                 te = db.GetData("url").Split("/")
                 titles = db.GetData("name").Trim
                 titles = getStr(titles, 24)
-                t_time = db.GetData("time")
 
 
                 If IO.File.Exists(Application.StartupPath & "\data\icons\" & te(2) & ".jpg") Then
@@ -728,8 +724,7 @@ Public Class UserBrowers
     End Sub
 
     Private Sub SiteUrl_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SiteUrl.KeyUp
-        Dim l As String = e.KeyCode
-        If l = 13 Then
+        If e.KeyCode = Keys.Enter Then
             ListBox1.Visible = False
             OpenUrl(SiteUrl.Text)
         Else
@@ -738,12 +733,12 @@ Public Class UserBrowers
             ListBox1.Width = sender.width + PictureBox1.Width + PictureBox8.Width + PictureBox13.Width - 1
             Show_List()
             If ListBox1.Visible = True Then
-                If l = 40 Then
+                If e.KeyCode = Keys.Down Then
                     '向下
                     ListBox1.Select()
                     ListBox1.SetSelected(0, True)
 
-                ElseIf l = 38 Then
+                ElseIf e.KeyCode = Keys.Up Then
                     '向上
                     ListBox1.Select()
                     ListBox1.SetSelected(ListBox1.Items.Count - 1, True)
@@ -832,7 +827,7 @@ Public Class UserBrowers
                 SiteUrl.Select()
                 SiteUrl.SelectAll()
             End If
-        ElseIf e.KeyCode = 13 Then
+        ElseIf e.KeyCode = Keys.Enter Then
             max_select = 0
             SiteUrl.Text = ListBox1.Text
             ListBox1.Visible = False
@@ -919,9 +914,7 @@ Public Class UserBrowers
 
     Public Sub GetImage(ByVal f As String)
         Try
-            Dim i As ImageFormat
-            i = ImageFormat.Jpeg
-            SaveImage(Application.StartupPath & "\data\pics\" & Replace(f, ":", "_") & ".jpg", i)
+            SaveImage(Application.StartupPath & "\data\pics\" & Replace(f, ":", "_") & ".jpg", ImageFormat.Jpeg)
         Catch
 
         End Try

@@ -1011,7 +1011,7 @@ Public Class UserBrowers
             Return
         End If
 
-        If String.IsNullOrEmpty(u) OrElse u.Equals("about:blank") Then
+        If u.Equals("about:blank") Then
             Null_Url()
             Return
         End If

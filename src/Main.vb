@@ -11,10 +11,10 @@ Public Class Main
     Private Sub New_Page(ByVal sender As Object, ByVal e As System.EventArgs, ByVal url As String)
         Dim n As Integer = Tab_Button.Length
         ReDim Preserve Tab_Button(n), UserBrowersArray(n)
-        BorwID = rand.Next
+        BrowID = rand.Next
         UserBrowersArray(n) = New MyBrow(url)
         With UserBrowersArray(n)
-            .Tag = BorwID
+            .Tag = BrowID
             .Dock = DockStyle.Fill
             AddHandler .TitleChanged, AddressOf Brow_TitleChanged
             AddHandler .New_Page, AddressOf New_Page
@@ -24,7 +24,7 @@ Public Class Main
         Controls.Add(UserBrowersArray(n))
         Tab_Button(n) = New MyTab
         With Tab_Button(n)
-            .Tag = BorwID
+            .Tag = BrowID
             .UserText = url
             AddHandler .UserClick, AddressOf Tab_UserClick
             AddHandler .UserUnload, AddressOf Tab_UserUnload

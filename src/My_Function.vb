@@ -10,7 +10,7 @@ Module My_Function
     Public Tab_Button(0) As MyTab                                      '分身按钮s
     Public Tab_This As Integer = 0                                     '当前工作分身
     Public UserBrowersArray(0) As MyBrow                               '用户s
-    Public BorwID As Integer                                           '随机的浏览器ID
+    Public BrowID As Integer                                           '随机的浏览器ID
     Public db As New MyDataBase                                        '总数据库
     Public lisi_data(20) As String                                     '验证数据
     Public lisi_logo As Integer = 0                                    '验证ID，加密时使用

@@ -25,7 +25,7 @@ Partial Class UserBrowers
         Me.Label2 = New System.Windows.Forms.Label()
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.BaiduToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.AbcToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.GoogleToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.FlashToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Panel5 = New System.Windows.Forms.Panel()
         Me.ListBox1 = New System.Windows.Forms.ListBox()
@@ -77,7 +77,7 @@ Partial Class UserBrowers
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BaiduToolStripMenuItem, Me.AbcToolStripMenuItem, Me.FlashToolStripMenuItem})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BaiduToolStripMenuItem, Me.GoogleToolStripMenuItem, Me.FlashToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.Size = New System.Drawing.Size(123, 70)
         '
@@ -88,12 +88,12 @@ Partial Class UserBrowers
         Me.BaiduToolStripMenuItem.Size = New System.Drawing.Size(122, 22)
         Me.BaiduToolStripMenuItem.Text = "百度搜索"
         '
-        'AbcToolStripMenuItem
+        'GoogleToolStripMenuItem
         '
-        Me.AbcToolStripMenuItem.Image = My.Resources.Resources.search_google
-        Me.AbcToolStripMenuItem.Name = "AbcToolStripMenuItem"
-        Me.AbcToolStripMenuItem.Size = New System.Drawing.Size(122, 22)
-        Me.AbcToolStripMenuItem.Text = "谷歌搜索"
+        Me.GoogleToolStripMenuItem.Image = My.Resources.Resources.search_google
+        Me.GoogleToolStripMenuItem.Name = "GoogleToolStripMenuItem"
+        Me.GoogleToolStripMenuItem.Size = New System.Drawing.Size(122, 22)
+        Me.GoogleToolStripMenuItem.Text = "谷歌搜索"
         '
         'FlashToolStripMenuItem
         '
@@ -368,7 +368,7 @@ Partial Class UserBrowers
     Friend WithEvents PictureBox7 As System.Windows.Forms.PictureBox
     Friend WithEvents PictureBox8 As System.Windows.Forms.PictureBox
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents AbcToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GoogleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BaiduToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FlashToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PictureBox11 As System.Windows.Forms.PictureBox

@@ -419,10 +419,10 @@ Public Class UserBrowers
     '页面内标题变化事件，修改相应标签
     Private Sub WebBrowser1_DocumentTitleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WebBrowser1.DocumentTitleChanged
 
-        Dim now As String = WebBrowser1.Url.OriginalString
+        Dim t_url As String = WebBrowser1.Url.OriginalString
 
-        If OldUrl <> now Or OldTitle <> WebBrowser1.DocumentTitle Then
-            OldUrl = now
+        If OldUrl <> t_url Or OldTitle <> WebBrowser1.DocumentTitle Then
+            OldUrl = t_url
             OldTitle = WebBrowser1.DocumentTitle
             If OldTitle = "" Then
                 OldTitle = OldUrl
@@ -519,11 +519,11 @@ Public Class UserBrowers
 
     '打开网页完成，修改当前窗口
     Private Sub WebBrowser1_Navigated(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs) Handles WebBrowser1.Navigated
-        Dim now As String = WebBrowser1.Url.OriginalString
+        Dim t_url As String = WebBrowser1.Url.OriginalString
 
-        If OldUrl <> now Then
-            SiteUrl.Text = now
-            OldUrl = now
+        If OldUrl <> t_url Then
+            SiteUrl.Text = t_url
+            OldUrl = t_url
             RaiseEvent TitleChanged(Me.Tag, "ThisOld", "1")
         End If
     End Sub
@@ -1128,7 +1128,7 @@ Public Class UserBrowers
         SendKeys.Send("^V")
     End Sub
 
-    Private Sub WebBrowser1_WindowClosing1() Handles WebBrowser1.WindowClosing
+    Private Sub WebBrowser1_WindowClosing() Handles WebBrowser1.WindowClosing
         RaiseEvent Tab_Unload(Me, EventArgs.Empty)
     End Sub
 

@@ -14,12 +14,12 @@ Public Class UserTab
     Public Selected As Boolean = True  '标签是否被选中
     Public IcoUrl As String '标签图标的绝对路径
     Private UserTitle As String '标签名称
-    Private w As Double = 0
+    Private oldWidth As Double = 0
     ''' <summary>
     ''' These start as "selected, empty title, width 0", so the first paint of a tab with nonzero
     ''' width always draws.
     ''' </summary>
-    Private oldse As Boolean = True
+    Private oldSelected As Boolean = True
     Private oldTitle As String = "" '刷新是否加快（如果状态与上一次的状态一样则不刷新）
     Public Property UserText() As String
         Get
@@ -88,8 +88,8 @@ Public Class UserTab
         End If
     End Sub
     Public Sub No_Focus() '未选中
-        ' oldse is not updated here, so the next reprint sees a changed state and redraws with the
-        ' title.
+        ' oldSelected is not updated here, so the next reprint sees a changed state and redraws with
+        ' the title.
         Selected = False
         Dim oldImage As Image = Image
         Image = New Bitmap(Width, Height)
@@ -155,9 +155,9 @@ Public Class UserTab
     Private Sub reprint()
         ' Setting Image repaints the control, and OnPaint calls this method. Without the check,
         ' every paint would replace Image and cause another paint.
-        If Not (w = Width AndAlso Selected = oldse AndAlso oldTitle = UserTitle) Then '如果状态改变或宽度改变则重新绘制，抑制骚动
-            w = Width
-            oldse = Selected
+        If Not (oldWidth = Width AndAlso Selected = oldSelected AndAlso oldTitle = UserTitle) Then '如果状态改变或宽度改变则重新绘制，抑制骚动
+            oldWidth = Width
+            oldSelected = Selected
             oldTitle = UserTitle
             Dim oldImage As Image = Image
             Image = New Bitmap(Width, Height)

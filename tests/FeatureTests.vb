@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 '每项功能一个测试，经过 Main 与 UserBrowers 的真实连接
-Public Class JobTests
+Public Class FeatureTests
 
     <Fact>
     Sub StartPageListsNewestFavouritesAndHistory()
